@@ -65,7 +65,7 @@ Public Class frmChild
 #Region " sub InitialiseSaveFileDialog_SQLquery "
 
     Private Sub Initialise_SaveFileDialog_SQLquery()
-        If Not Registry.InitialDirectory Is Nothing Then Me.SaveFileDialog_SQLquery.InitialDirectory = Registry.InitialDirectory
+        If Not [Global].Registry.InitialDirectory Is Nothing Then Me.SaveFileDialog_SQLquery.InitialDirectory = [Global].Registry.InitialDirectory
     End Sub
 
 #End Region
@@ -124,10 +124,10 @@ Public Class frmChild
         Call InitialiseSQLqueryFont()
         Call Initialise_SaveFileDialog_SQLquery()
         Call InitialiseSQLresultsRichEditFont()
-        ResultsAsText = Registry.ResultsAsText
-        TextResultsDelimited = Registry.TextResultsDelimiter
-        DisplayRecordsAffected = Registry.DisplayRecordsAffected
-        ScrollRecordsAsReceived = Registry.ScrollRecordsAsReceived
+        ResultsAsText = [Global].Registry.ResultsAsText
+        TextResultsDelimited = [Global].Registry.TextResultsDelimiter
+        DisplayRecordsAffected = [Global].Registry.DisplayRecordsAffected
+        ScrollRecordsAsReceived = [Global].Registry.ScrollRecordsAsReceived
         Call FileNameChange()
         Call InitialiseResults()
         Call SetUpStatusBar()
@@ -236,8 +236,8 @@ Public Class frmChild
         'If SQLQueryFile is specified then update registry settings with SQL Query file path
 
         If Me.SaveFileDialog_SQLquery.FileName <> "" Then
-            Registry.InitialDirectory = IO.Path.GetDirectoryName(Me.SaveFileDialog_SQLquery.FileName)
-            Call Registry.RecentFiles.Add(Me.SaveFileDialog_SQLquery.FileName)
+            [Global].Registry.InitialDirectory = IO.Path.GetDirectoryName(Me.SaveFileDialog_SQLquery.FileName)
+            Call [Global].Registry.RecentFiles.Add(Me.SaveFileDialog_SQLquery.FileName)
         End If
 
         Call UpdateFormCaption()
@@ -285,11 +285,11 @@ Public Class frmChild
 
     Private Sub InitialiseSQLqueryFont()
         ' An unset font name keeps the designer font.
-        If Not Registry.SQLQueryFont.Name Is Nothing Then
+        If Not [Global].Registry.SQLQueryFont.Name Is Nothing Then
             ' Sizes below 6 points are raised to 6, and the corrected size is written back to the
             ' settings.
-            If Registry.SQLQueryFont.Size < 6 Then Registry.SQLQueryFont.Size = 6
-            Me.richtextbox_SQLquery.Font = New Font(Registry.SQLQueryFont.Name, Registry.SQLQueryFont.Size)
+            If [Global].Registry.SQLQueryFont.Size < 6 Then [Global].Registry.SQLQueryFont.Size = 6
+            Me.richtextbox_SQLquery.Font = New Font([Global].Registry.SQLQueryFont.Name, [Global].Registry.SQLQueryFont.Size)
         End If
     End Sub
 
@@ -298,8 +298,8 @@ Public Class frmChild
 #Region " sub InitialiseSQLresultsRichEditFont "
 
     Private Sub InitialiseSQLresultsRichEditFont()
-        If Not Registry.SQLresults_RichEdit_Font.Name Is Nothing Then
-            Me.RichTextBox_SQLresults.Font = New Font(Registry.SQLresults_RichEdit_Font.Name, Registry.SQLresults_RichEdit_Font.Size)
+        If Not [Global].Registry.SQLresults_RichEdit_Font.Name Is Nothing Then
+            Me.RichTextBox_SQLresults.Font = New Font([Global].Registry.SQLresults_RichEdit_Font.Name, [Global].Registry.SQLresults_RichEdit_Font.Size)
         End If
     End Sub
 
@@ -315,18 +315,18 @@ Public Class frmChild
             Me.FontDialog.Font = Me.richtextbox_SQLquery.Font
             If Me.FontDialog.ShowDialog() = DialogResult.OK Then
                 Me.richtextbox_SQLquery.Font = Me.FontDialog.Font
-                Registry.SQLQueryFont.ReadableString = Me.richtextbox_SQLquery.Font.ToString
-                Registry.SQLQueryFont.Name = Me.richtextbox_SQLquery.Font.Name
-                Registry.SQLQueryFont.Size = Me.richtextbox_SQLquery.Font.Size
+                [Global].Registry.SQLQueryFont.ReadableString = Me.richtextbox_SQLquery.Font.ToString
+                [Global].Registry.SQLQueryFont.Name = Me.richtextbox_SQLquery.Font.Name
+                [Global].Registry.SQLQueryFont.Size = Me.richtextbox_SQLquery.Font.Size
             End If
         End If
         If RichTextBox.Name = Me.RichTextBox_SQLresults.Name Then
             Me.FontDialog.Font = Me.RichTextBox_SQLresults.Font
             If Me.FontDialog.ShowDialog() = DialogResult.OK Then
                 Me.RichTextBox_SQLresults.Font = Me.FontDialog.Font
-                Registry.SQLresults_RichEdit_Font.ReadableString = Me.RichTextBox_SQLresults.Font.ToString
-                Registry.SQLresults_RichEdit_Font.Name = Me.RichTextBox_SQLresults.Font.Name
-                Registry.SQLresults_RichEdit_Font.Size = Me.RichTextBox_SQLresults.Font.Size
+                [Global].Registry.SQLresults_RichEdit_Font.ReadableString = Me.RichTextBox_SQLresults.Font.ToString
+                [Global].Registry.SQLresults_RichEdit_Font.Name = Me.RichTextBox_SQLresults.Font.Name
+                [Global].Registry.SQLresults_RichEdit_Font.Size = Me.RichTextBox_SQLresults.Font.Size
             End If
         End If
     End Sub
@@ -659,13 +659,13 @@ Public Class frmChild
 
     Public Sub Action_Query_Results_Grid()
         ' Registry keeps the choice for new windows. This window uses it from the next Execute.
-        Registry.ResultsAsText = False
+        [Global].Registry.ResultsAsText = False
         ResultsAsText = False
         Call frmMDI.EnableDisable_Menus_And_ToolBarButtons()
     End Sub
 
     Public Sub Action_Query_Results_Text()
-        Registry.ResultsAsText = True
+        [Global].Registry.ResultsAsText = True
         ResultsAsText = True
         Call frmMDI.EnableDisable_Menus_And_ToolBarButtons()
     End Sub
@@ -747,7 +747,7 @@ Public Class frmChild
         TextQueryResultsCacheRows += 1
         Me.TextQueryResultsCache.Append(Text)
 
-        If TextQueryResultsCacheRows Mod Registry.TextBufferRecords = 0 Then
+        If TextQueryResultsCacheRows Mod [Global].Registry.TextBufferRecords = 0 Then
             ' Invoke create a deadlock between the RichTextBoxAppendText and the MainUserInterface Thread
             ' Therefore changes at this point must be done via the MainUserInterface Thread, so I use delegate.
             Dim del As New Delegate_RichTextBox_AppendText(AddressOf RichTextBox_AppendText)
@@ -853,7 +853,7 @@ Public Class frmChild
 
                     ' Read for each batch, so a changed timeout setting applies from the next
                     ' batch.
-                    Me.SqlCommand.CommandTimeout = Registry.CommandTimeOut
+                    Me.SqlCommand.CommandTimeout = [Global].Registry.CommandTimeOut
                     Dim SQLDataReader As SqlDataReader = SqlCommand.ExecuteReader()
                     Try
                         Dim FieldCount As Integer
@@ -1140,7 +1140,7 @@ Public Class frmChild
                         Exit Sub
                     End If
 
-                    Me.SqlCommand.CommandTimeout = Registry.CommandTimeOut
+                    Me.SqlCommand.CommandTimeout = [Global].Registry.CommandTimeOut
                     Dim SQLDataReader As SqlDataReader = SqlCommand.ExecuteReader()
                     Try
                         Dim GridResults As ListView

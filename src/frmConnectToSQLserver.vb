@@ -11,10 +11,10 @@ Public Class frmConnectToSQLserver
   Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
     ' Setting Checked raises CheckedChanged, which enables or disables the login fields. Both
     ' buttons are set so the pair stays consistent.
-    RadioButton_WindowsNTauthentication.Checked = Registry.WindowsNTAuthentication
-    RadioButton_SQLserverAuthentication.Checked = Not Registry.WindowsNTAuthentication
-    TextBox_UserName.Text = Registry.UserName
-    ComboBox_SQLservers.Text = Registry.SQLserver
+    RadioButton_WindowsNTauthentication.Checked = [Global].Registry.WindowsNTAuthentication
+    RadioButton_SQLserverAuthentication.Checked = Not [Global].Registry.WindowsNTAuthentication
+    TextBox_UserName.Text = [Global].Registry.UserName
+    ComboBox_SQLservers.Text = [Global].Registry.SQLserver
     AppendHostSQLserversNamedInstancesToDropDownComboBox()
 
     ' With no remembered server, the first listed entry is chosen. That is the first instance
@@ -27,9 +27,9 @@ Public Class frmConnectToSQLserver
   Handles MyBase.Closed
 
     ' This runs on every close, OK or Cancel. The password is never stored.
-    Registry.SQLserver = ComboBox_SQLservers.Text
-    Registry.WindowsNTAuthentication = RadioButton_WindowsNTauthentication.Checked
-    Registry.UserName = TextBox_UserName.Text
+    [Global].Registry.SQLserver = ComboBox_SQLservers.Text
+    [Global].Registry.WindowsNTAuthentication = RadioButton_WindowsNTauthentication.Checked
+    [Global].Registry.UserName = TextBox_UserName.Text
 
   End Sub
 
@@ -96,11 +96,11 @@ Public Class frmConnectToSQLserver
         If sServiceName = "MSSQLSERVER" Then ComboBox_SQLservers.Items.Add(ServiceController.MachineName)
       Next
 
-      ComboBox_SQLservers.Items.Add("(Local)")
-      ComboBox_SQLservers.Items.Add(".")
     Catch Exception As Exception
       MsgBox(Exception.Message)
     End Try
+    ComboBox_SQLservers.Items.Add("(Local)")
+    ComboBox_SQLservers.Items.Add(".")
 
   End Sub
 

@@ -237,6 +237,7 @@ Public Class frmMDI
 
     Private Sub frmMDI_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
+        [Global].Registry.SaveMemoryToRegistry()
         ' Nothing may read [Global].Registry after this point.
         [Global].Registry = Nothing
 
