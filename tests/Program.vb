@@ -1,0 +1,89 @@
+''' <summary>
+''' One run of the program for a test: its main window (the frmMDI default instance) on a thread of
+''' its own with a message loop, as Application.Run gives the program, so that the query threads'
+''' Invoke calls are answered. Starting clears the stored settings first unless told to keep them;
+''' Dispose closes the main window, which saves them.
+''' </summary>
+Public Class Program
+    Implements IDisposable
+
+    Private Shared Host As Control
+    Private Shared HostThread As Threading.Thread
+
+    Public Sub New(Optional ByVal KeepSettings As Boolean = False)
+        If Not KeepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\WWW.BRIRELIN", False)
+        Dim Ready As New Threading.ManualResetEvent(False)
+        HostThread = New Threading.Thread(Sub()
+                                              Host = New Control
+                                              Host.CreateControl()
+                                              Ready.Set()
+                                              Application.Run()
+                                          End Sub)
+        HostThread.SetApartmentState(Threading.ApartmentState.STA)
+        HostThread.IsBackground = True
+        HostThread.Start()
+        Ready.WaitOne()
+        ' Tests begin behind the licence check: the timer that shows it is stopped at once.
+        Run(Sub()
+                Main.Show()
+                Main.TimerLicence.Enabled = False
+            End Sub)
+    End Sub
+
+    ''' <summary>The running main window; read it on the program's thread only.</summary>
+    Public ReadOnly Property Main As frmMDI
+        Get
+            Return WWW.BRIRELIN.NordaZa.My.MyProject.Forms.frmMDI
+        End Get
+    End Property
+
+    Public Function Run(Of T)(ByVal Work As Func(Of T)) As T
+        Return CType(Host.Invoke(Work), T)
+    End Function
+
+    Public Sub Run(ByVal Work As Action)
+        Host.Invoke(Work)
+    End Sub
+
+    ''' <summary>Waits, with the program running, until Condition holds on its thread.</summary>
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+        Dim Deadline As Date = Now.AddSeconds(Seconds)
+        Do Until Run(Condition)
+            If Now > Deadline Then Throw New TimeoutException("condition not met")
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal window whose type name is FormTypeName, as a user would, once it is
+    ''' open; a message box is answered with its first button. Returns the text the window showed.
+    ''' </summary>
+    Public Function Answer(ByVal FormTypeName As String, Optional ByVal Action As Action(Of Form) = Nothing) As Func(Of String)
+        Dim Shown As String = Nothing
+        Run(Sub()
+                Dim Poll As New Timer With {.Interval = 100}
+                AddHandler Poll.Tick, Sub()
+                                          For Each Open As Form In Application.OpenForms
+                                              If Open.GetType.Name = FormTypeName AndAlso Open.Visible Then
+                                                  Poll.Stop()
+                                                  Dim Field = Open.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                  Shown = If(Field Is Nothing, Open.Text, CStr(Field.GetValue(Open)))
+                                                  If Action Is Nothing Then Open.DialogResult = DialogResult.OK Else Action(Open)
+                                                  Exit For
+                                              End If
+                                          Next
+                                      End Sub
+                Poll.Start()
+            End Sub)
+        Return Function() Shown
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Run(Sub()
+                Main.Close()
+                Application.ExitThread()
+            End Sub)
+        HostThread.Join()
+    End Sub
+
+End Class
