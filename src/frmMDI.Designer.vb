@@ -176,7 +176,7 @@ Partial Class frmMDI
         Me.MenuItem_Help_About = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog_SQLquery = New System.Windows.Forms.OpenFileDialog
         Me.ImageList = New System.Windows.Forms.ImageList(Me.components)
-        Me.ToolBar = New System.Windows.Forms.ToolBar
+        Me.ToolBar = New ToolBarWithoutFocus
         Me.ToolBarButton_New = New System.Windows.Forms.ToolBarButton
         Me.ToolBarButton_Open = New System.Windows.Forms.ToolBarButton
         Me.ToolBarButton_Save = New System.Windows.Forms.ToolBarButton
