@@ -51,8 +51,8 @@ Partial Class frmHelpUnableToConnect
         Me.RichTextBox1.TabIndex = 1
         Me.RichTextBox1.Text = "Unable to connect to SQL Server. Please check that:" & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(10) & _
             "- the SQL Server name is spelt correctly;" & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "- that SQL Server is running and can be reached from this computer;" & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "- with SQL Server Authentication, the User Name and Password are those of a SQL Server login." & Global.Microsoft.VisualBasic.ChrW(10) & _
+            "- SQL Server is running and can be reached from this computer;" & Global.Microsoft.VisualBasic.ChrW(10) & _
+            "- with SQL Server Authentication, the User Name and Password are those of a SQL Server login;" & Global.Microsoft.VisualBasic.ChrW(10) & _
             "- with Windows NT Authentication, your Windows account has been granted access to SQL Server."
         '
         'Button_OK
