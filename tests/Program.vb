@@ -7,13 +7,12 @@
 Public Class Program
     Implements IDisposable
 
-    Private Shared Host As Control
-    Private Shared HostThread As Threading.Thread
+    Private Host As Control
 
     Public Sub New(Optional ByVal KeepSettings As Boolean = False)
         If Not KeepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\WWW.BRIRELIN", False)
         Dim Ready As New Threading.ManualResetEvent(False)
-        HostThread = New Threading.Thread(Sub()
+        Dim HostThread As New Threading.Thread(Sub()
                                               Host = New Control
                                               Host.CreateControl()
                                               Ready.Set()
@@ -78,12 +77,32 @@ Public Class Program
         Return Function() Shown
     End Function
 
+    ''' <summary>
+    ''' File > Connect as a user does it: the dialog is given the server and a SQL Server login, and
+    ''' OK opens the query window, which is returned.
+    ''' </summary>
+    Public Function Connect(ByVal Server As StandInServer, Optional ByVal Password As String = StandInServer.Password) As frmChild
+        ' Listing the local servers fails under Mono (ServiceController.GetServices) with a message.
+        Answer("MessageBoxForm")
+        Answer("frmConnectToSQLserver", Sub(Dialog)
+                                            With DirectCast(Dialog, frmConnectToSQLserver)
+                                                .ComboBox_SQLservers.Text = Server.DataSource
+                                                .RadioButton_SQLserverAuthentication.Checked = True
+                                                .TextBox_UserName.Text = StandInServer.User
+                                                .TextBox_Password.Text = Password
+                                                .Button_OK.PerformClick()
+                                            End With
+                                        End Sub)
+        Return Run(Function()
+                       Main.MenuItem_File_Connect.PerformClick()
+                       Return DirectCast(Main.ActiveMdiChild, frmChild)
+                   End Function)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        Run(Sub()
-                Main.Close()
-                Application.ExitThread()
-            End Sub)
-        HostThread.Join()
+        ' The thread is left to end with the test run: a hidden Find window refuses to close, which
+        ' keeps Application.ExitThread from ending its loop.
+        Run(Sub() Main.Close())
     End Sub
 
 End Class
