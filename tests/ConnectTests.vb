@@ -1,3 +1,4 @@
+''' <summary>File > Connect, File > New, the Database drop-down and the Window menu.</summary>
 <Collection("Server")>
 Public Class ConnectTests
 
@@ -20,6 +21,64 @@ Public Class ConnectTests
                         Assert.Equal(Server.DataSource, [Global].Registry.SQLserver)
                         Assert.Equal(StandInServer.User, [Global].Registry.UserName)
                         Assert.False([Global].Registry.WindowsNTAuthentication)
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFailedLoginShowsTheErrorAndHelpAndOpensNoWindow()
+        Using App As New Program
+            Dim Message As Func(Of String) = App.Answer("Login failed")
+            App.Answer("frmHelpUnableToConnect")
+            Dim Child As frmChild = App.Connect(Server, "wrong")
+            Assert.Null(Child)
+            Assert.Contains("Login failed for user 'tester'.", Message())
+            Assert.Equal("Connections:0", App.Run(Function() App.Main.StatusBarPanel_Connections.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DatabasesAreListedAndChosenFromTheToolbarAndFileNewKeepsTheDatabase()
+        Using App As New Program
+            Dim Child As frmChild = App.Connect(Server)
+            App.Execute(Child, "CREATE DATABASE Sales")
+            App.Run(Sub()
+                        Program.Popup(App.Main.ContextMenu_Databases)
+                        Dim Items = App.Main.ContextMenu_Databases.MenuItems.Cast(Of MenuItem)().ToList()
+                        Assert.Contains("Sales", Items.Select(Function(I) I.Text))
+                        Assert.True(Items.Single(Function(I) I.Text = "master").Checked)
+                        Items.Single(Function(I) I.Text = "Sales").PerformClick()
+                        Assert.Equal("Sales (150)", Child.StatusBarPanel_Database.Text)
+                        Assert.Equal("Sales", App.Main.ToolBarButton_Database.Text)
+                        Assert.Contains("STANDIN.Sales", Child.Text)
+                        App.Main.MenuItem_File_New.PerformClick()
+                        Dim Second As frmChild = DirectCast(App.Main.ActiveMdiChild, frmChild)
+                        Assert.NotSame(Child, Second)
+                        Assert.Equal("Sales", Second.Database)
+                        Assert.Equal("Connections:2", App.Main.StatusBarPanel_Connections.Text)
+                    End Sub)
+            ' A USE in a batch shows once the run ends.
+            App.Execute(Child, "USE master")
+            Assert.Equal("master (150)", App.Run(Function() Child.StatusBarPanel_Database.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenuArrangesTheQueryWindows()
+        Using App As New Program
+            Dim First As frmChild = App.Connect(Server)
+            App.Run(Sub()
+                        App.Main.MenuItem_File_New.PerformClick()
+                        Dim Second As frmChild = DirectCast(App.Main.ActiveMdiChild, frmChild)
+                        App.Main.MenuItem_Window_TitleVertical.PerformClick()
+                        Assert.Equal(First.Top, Second.Top)
+                        Assert.NotEqual(First.Left, Second.Left)
+                        App.Main.MenuItem_Window_TitleHorizontal.PerformClick()
+                        Assert.Equal(First.Left, Second.Left)
+                        Assert.NotEqual(First.Top, Second.Top)
+                        App.Main.MenuItem_Window_Cascade.PerformClick()
+                        Assert.NotEqual(First.Top, Second.Top)
+                        Assert.NotEqual(First.Left, Second.Left)
                     End Sub)
         End Using
     End Sub

@@ -9,23 +9,23 @@ Public Class Program
 
     Private Host As Control
 
-    Public Sub New(Optional ByVal KeepSettings As Boolean = False)
+    ''' <summary>Tests begin behind the licence check: unless ShowLicence, its timer is stopped at once.</summary>
+    Public Sub New(Optional ByVal KeepSettings As Boolean = False, Optional ByVal ShowLicence As Boolean = False)
         If Not KeepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\WWW.BRIRELIN", False)
         Dim Ready As New Threading.ManualResetEvent(False)
         Dim HostThread As New Threading.Thread(Sub()
-                                              Host = New Control
-                                              Host.CreateControl()
-                                              Ready.Set()
-                                              Application.Run()
-                                          End Sub)
+                                                   Host = New Control
+                                                   Host.CreateControl()
+                                                   Ready.Set()
+                                                   Application.Run()
+                                               End Sub)
         HostThread.SetApartmentState(Threading.ApartmentState.STA)
         HostThread.IsBackground = True
         HostThread.Start()
         Ready.WaitOne()
-        ' Tests begin behind the licence check: the timer that shows it is stopped at once.
         Run(Sub()
                 Main.Show()
-                Main.TimerLicence.Enabled = False
+                If Not ShowLicence Then Main.TimerLicence.Enabled = False
             End Sub)
     End Sub
 
@@ -45,7 +45,7 @@ Public Class Program
     End Sub
 
     ''' <summary>Waits, with the program running, until Condition holds on its thread.</summary>
-    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 30)
         Dim Deadline As Date = Now.AddSeconds(Seconds)
         Do Until Run(Condition)
             If Now > Deadline Then Throw New TimeoutException("condition not met")
@@ -54,19 +54,20 @@ Public Class Program
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal window whose type name is FormTypeName, as a user would, once it is
-    ''' open; a message box is answered with its first button. Returns the text the window showed.
+    ''' Answers the next modal window whose type name is Match, or whose title or message holds it,
+    ''' once it is open, as a user would: with Action, or else OK. Returns what the window showed.
     ''' </summary>
-    Public Function Answer(ByVal FormTypeName As String, Optional ByVal Action As Action(Of Form) = Nothing) As Func(Of String)
+    Public Function Answer(ByVal Match As String, Optional ByVal Action As Action(Of Form) = Nothing) As Func(Of String)
         Dim Shown As String = Nothing
         Run(Sub()
                 Dim Poll As New Timer With {.Interval = 100}
                 AddHandler Poll.Tick, Sub()
                                           For Each Open As Form In Application.OpenForms
-                                              If Open.GetType.Name = FormTypeName AndAlso Open.Visible Then
+                                              Dim Field = Open.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                              Dim Text As String = If(Field Is Nothing, Open.Text, CStr(Field.GetValue(Open)))
+                                              If (Open.GetType.Name = Match OrElse Text.Contains(Match)) AndAlso Open.Visible Then
                                                   Poll.Stop()
-                                                  Dim Field = Open.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                  Shown = If(Field Is Nothing, Open.Text, CStr(Field.GetValue(Open)))
+                                                  Shown = Text
                                                   If Action Is Nothing Then Open.DialogResult = DialogResult.OK Else Action(Open)
                                                   Exit For
                                               End If
@@ -75,6 +76,14 @@ Public Class Program
                 Poll.Start()
             End Sub)
         Return Function() Shown
+    End Function
+
+    ''' <summary>Types Text into the dialog's text box and presses its button named Button.</summary>
+    Public Shared Function Typing(ByVal Text As String, Optional ByVal Button As String = "OK") As Action(Of Form)
+        Return Sub(Dialog)
+                   Dialog.Controls.OfType(Of TextBox)().First().Text = Text
+                   Dialog.Controls.OfType(Of Button)().First(Function(B) B.Text = Button).PerformClick()
+               End Sub
     End Function
 
     ''' <summary>
@@ -98,6 +107,27 @@ Public Class Program
                        Return DirectCast(Main.ActiveMdiChild, frmChild)
                    End Function)
     End Function
+
+    ''' <summary>
+    ''' Query > Execute on Sql in Child's query box (only Selected, when given, is selected) and
+    ''' waits for the run to end; returns the text results, line ends as LF.
+    ''' </summary>
+    Public Function Execute(ByVal Child As frmChild, ByVal Sql As String, Optional ByVal Selected As String = Nothing) As String
+        Run(Sub()
+                Child.Activate()
+                Child.richtextbox_SQLquery.Text = Sql
+                Child.richtextbox_SQLquery.Focus()
+                If Selected IsNot Nothing Then Child.richtextbox_SQLquery.Select(Sql.IndexOf(Selected), Selected.Length)
+                Main.MenuItem_Query_Execute.PerformClick()
+            End Sub)
+        WaitFor(Function() Not Child.Executing)
+        Return Run(Function() Child.RichTextBox_SQLresults.Text.Replace(vbCr, ""))
+    End Function
+
+    ''' <summary>Raises a menu's Popup event, as opening it does.</summary>
+    Public Shared Sub Popup(ByVal Menu As Menu)
+        Menu.GetType.GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Menu, {EventArgs.Empty})
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The thread is left to end with the test run: a hidden Find window refuses to close, which
