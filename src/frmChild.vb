@@ -413,7 +413,7 @@ Public Class frmChild
 #Region " function FindMyText(text As String) As Boolean "
 
     ''' <summary>
-    ''' Last search text, reused by Find Next. Action_Edit_GotoLine overwrites it with Chr(13).
+    ''' Last search text, reused by Find Next. Action_Edit_GotoLine overwrites it with Chr(10).
     ''' </summary>
     Dim FindWhat As String = ""
 
@@ -443,6 +443,8 @@ Public Class frmChild
             ' replace it.
             start = RichTextBox.Find(text, start, RichTextBoxFinds.None)
             Found = start >= 0
+            ' Mono's Find does not select the match itself.
+            If Found Then RichTextBox.Select(start, text.Length)
         End If
 
         'set last FindWhat
@@ -548,7 +550,7 @@ Public Class frmChild
         FirstFind = True
         Found = True
         For i = 2 To Line
-            Found = Me.FindMyText(Chr(13), FirstFind)
+            Found = Me.FindMyText(Chr(10), FirstFind)
             FirstFind = False
             If Found = False Then
                 MsgBox("Line does not exist >", MsgBoxStyle.Exclamation)
