@@ -1,28 +1,31 @@
 ''' <summary>
-''' One run of the program for a test: its main window (the frmMDI default instance) on a thread of
-''' its own with a message loop, as Application.Run gives the program, so that the query threads'
-''' Invoke calls are answered. Starting clears the stored settings first unless told to keep them;
-''' Dispose closes the main window, which saves them.
+''' One run of the program for a test: its main window (the frmMDI default instance) on the test
+''' run's one program thread, which has a message loop as Application.Run gives the program, so that
+''' the query threads' Invoke calls are answered. Starting clears the stored settings first unless
+''' told to keep them; Dispose closes the main window, which saves them, and the next run's main
+''' window is a new default instance on the same thread.
 ''' </summary>
 Public Class Program
     Implements IDisposable
 
-    Private Host As Control
+    Private Shared Host As Control
 
     ''' <summary>Tests begin behind the licence check: unless ShowLicence, its timer is stopped at once.</summary>
     Public Sub New(Optional ByVal KeepSettings As Boolean = False, Optional ByVal ShowLicence As Boolean = False)
         If Not KeepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\WWW.BRIRELIN", False)
-        Dim Ready As New Threading.ManualResetEvent(False)
-        Dim HostThread As New Threading.Thread(Sub()
-                                                   Host = New Control
-                                                   Host.CreateControl()
-                                                   Ready.Set()
-                                                   Application.Run()
-                                               End Sub)
-        HostThread.SetApartmentState(Threading.ApartmentState.STA)
-        HostThread.IsBackground = True
-        HostThread.Start()
-        Ready.WaitOne()
+        If Host Is Nothing Then
+            Dim Ready As New Threading.ManualResetEvent(False)
+            Dim HostThread As New Threading.Thread(Sub()
+                                                       Host = New Control
+                                                       Host.CreateControl()
+                                                       Ready.Set()
+                                                       Application.Run()
+                                                   End Sub)
+            HostThread.SetApartmentState(Threading.ApartmentState.STA)
+            HostThread.IsBackground = True
+            HostThread.Start()
+            Ready.WaitOne()
+        End If
         Run(Sub()
                 Main.Show()
                 If Not ShowLicence Then Main.TimerLicence.Enabled = False
@@ -129,10 +132,17 @@ Public Class Program
         Menu.GetType.GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Menu, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' Closes the main window, as File > Exit does, and disposes the program's windows that are
+    ''' left, the hidden Find windows among them.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' The thread is left to end with the test run: a hidden Find window refuses to close, which
-        ' keeps Application.ExitThread from ending its loop.
-        Run(Sub() Main.Close())
+        Run(Sub()
+                Main.Close()
+                For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    Open.Dispose()
+                Next
+            End Sub)
     End Sub
 
 End Class
