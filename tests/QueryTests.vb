@@ -111,6 +111,40 @@ Public Class QueryTests
     End Sub
 
     <Fact>
+    Public Sub ResultsOptionsSetTheWindowAndAreRemembered()
+        Using App As New Program
+            Dim Child As frmChild = App.Connect(Server)
+            App.Run(Sub()
+                        App.Main.MenuItem_Results_InGrid.PerformClick()
+                        Assert.False(Child.ResultsAsText)
+                        Assert.Equal(9, App.Main.ToolBarButton_GridText.ImageIndex)
+                        App.Main.MenuItem_ContextMenu_Text.PerformClick()
+                        Assert.True(Child.ResultsAsText)
+                        Assert.True([Global].Registry.ResultsAsText)
+                        Assert.Equal(10, App.Main.ToolBarButton_GridText.ImageIndex)
+                        App.Main.MenuItem_Results_TextDelimter_Comma.PerformClick()
+                        Assert.True(App.Main.MenuItem_Results_TextDelimter_Comma.Checked)
+                        Assert.False(App.Main.MenuItem_Results_TextDelimter_Tab.Checked)
+                        Assert.Equal(TextResultsDelimiter.Comma, [Global].Registry.TextResultsDelimiter)
+                        App.Main.MenuItem_Results_TextScrollAsReceived.PerformClick()
+                        Assert.True(Child.ScrollRecordsAsReceived)
+                        Assert.True([Global].Registry.ScrollRecordsAsReceived)
+                    End Sub)
+            App.Answer("Results Text Buffer", Program.Typing("0"))
+            App.Run(Sub() App.Main.MenuItem_Results_ResultsBuffer.PerformClick())
+            App.Answer("Results Text Buffer", Program.Typing("5"))
+            App.Run(Sub() App.Main.MenuItem_Results_ResultsBuffer.PerformClick())
+            App.Answer("Time Out", Program.Typing("7"))
+            App.Run(Sub() App.Main.MenuItem_CommandTimeOut.PerformClick())
+            App.Execute(Child, "SELECT 1")
+            App.Run(Sub()
+                        Assert.Equal(5, [Global].Registry.TextBufferRecords)
+                        Assert.Equal(7, Child.SqlCommand.CommandTimeout)
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StatusBarFollowsTheCaretAndTheInsertKey()
         Using App As New Program
             Dim Child As frmChild = App.Connect(Server)
