@@ -12,6 +12,7 @@ Public Class ConnectTests
     Public Sub ConnectOpensAQueryWindowWithItsStatusBar()
         Using App As New Program
             Dim Child As frmChild = App.Connect(Server)
+            Assert.Equal({"(Local)", "."}, App.ServersListed)
             App.Run(Sub()
                         Assert.Equal("STANDIN (15.00.2000)", Child.StatusBarPanel_ServerName.Text)
                         Assert.Matches("^tester \(\d+\)$", Child.StatusBarPanel_LoginName.Text)

@@ -89,6 +89,9 @@ Public Class Program
                End Sub
     End Function
 
+    ''' <summary>The servers that the last connect dialog listed.</summary>
+    Public ServersListed As List(Of String)
+
     ''' <summary>
     ''' File > Connect as a user does it: the dialog is given the server and a SQL Server login, and
     ''' OK opens the query window, which is returned.
@@ -98,6 +101,7 @@ Public Class Program
         Answer("MessageBoxForm")
         Answer("frmConnectToSQLserver", Sub(Dialog)
                                             With DirectCast(Dialog, frmConnectToSQLserver)
+                                                ServersListed = .ComboBox_SQLservers.Items.Cast(Of String)().ToList()
                                                 .ComboBox_SQLservers.Text = Server.DataSource
                                                 .RadioButton_SQLserverAuthentication.Checked = True
                                                 .TextBox_UserName.Text = StandInServer.User
