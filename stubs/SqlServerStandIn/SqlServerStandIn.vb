@@ -131,6 +131,13 @@ Class Session
     End Sub
 
     Private Sub Work()
+        Try
+            Serve()
+        Catch ' the client has gone
+        End Try
+    End Sub
+
+    Private Sub Serve()
         For Each Item As Tuple(Of Byte, Byte()) In Queue.GetConsumingEnumerable()
             Select Case Item.Item1
                 Case 6
