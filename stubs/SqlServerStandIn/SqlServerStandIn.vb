@@ -132,31 +132,27 @@ Class Session
 
     Private Sub Work()
         Try
-            Serve()
+            For Each Item As Tuple(Of Byte, Byte()) In Queue.GetConsumingEnumerable()
+                Select Case Item.Item1
+                    Case 6
+                        If AcknowledgedEarly > 0 Then
+                            AcknowledgedEarly -= 1
+                        Else
+                            Interlocked.Exchange(Cancelled, 0)
+                            Done(&H20, 0, 0)
+                            Flush(True)
+                        End If
+                    Case 0
+                        If Database <> LoginDatabase Then Open(LoginDatabase)
+                    Case 1
+                        RunBatch(Item.Item2)
+                    Case Else
+                        Error_(New TdsError(50000, "The SQL Server stand-in runs SQL batches only."))
+                        Flush(True)
+                End Select
+            Next
         Catch ' the client has gone
         End Try
-    End Sub
-
-    Private Sub Serve()
-        For Each Item As Tuple(Of Byte, Byte()) In Queue.GetConsumingEnumerable()
-            Select Case Item.Item1
-                Case 6
-                    If AcknowledgedEarly > 0 Then
-                        AcknowledgedEarly -= 1
-                    Else
-                        Interlocked.Exchange(Cancelled, 0)
-                        Done(&H20, 0, 0)
-                        Flush(True)
-                    End If
-                Case 0
-                    If Database <> LoginDatabase Then Open(LoginDatabase)
-                Case 1
-                    RunBatch(Item.Item2)
-                Case Else
-                    Error_(New TdsError(50000, "The SQL Server stand-in runs SQL batches only."))
-                    Flush(True)
-            End Select
-        Next
     End Sub
 
     '**** Packets
