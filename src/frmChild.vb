@@ -1016,6 +1016,7 @@ Public Class frmChild
     Private Delegate Function Delegate_New_Grid(ByVal Text As String, ByVal ResultSet As Integer) As ListView
     Private Delegate Sub Delegate_DisplayGridColumnHeaders(ByVal SQLDataReader As SqlDataReader)
     Private Delegate Sub Delegate_DisplayGridColumnValues()
+    Private Delegate Sub Delegate_SizeGrid(ByVal Height As Integer, ByVal Dock As DockStyle)
 
     ''' <summary>
     ''' Runs on the UI thread through Invoke, because controls must be created and added on the
@@ -1077,6 +1078,12 @@ Public Class frmChild
 
     End Sub
 
+    ''' <summary>Fits the grid to its rows, or lets it fill the page (the height is then not used).</summary>
+    Private Sub SizeGrid(ByVal Height As Integer, ByVal Dock As DockStyle)
+        Me.GridResults_CurrentListView.Height = Height
+        Me.GridResults_CurrentListView.Dock = Dock
+    End Sub
+
     Private Sub DisplayGridColumnValues()
         'Display Grid Column Values
         Dim OneGridRowText As ListViewItem
@@ -1109,6 +1116,8 @@ Public Class frmChild
             DelegateRichTextBoxAppendText = AddressOf RichTextBox_AppendText
             DelegateNewGrid = AddressOf New_Grid
             DelegateGridColumnValues = AddressOf DisplayGridColumnValues
+            Dim DelegateGridColumnHeaders As Delegate_DisplayGridColumnHeaders = AddressOf DisplayGridColumnHeaders
+            Dim DelegateSizeGrid As Delegate_SizeGrid = AddressOf SizeGrid
 
             If CancelRequested Then
                 MainStatusResultText = "Query Cancelled."
@@ -1159,8 +1168,8 @@ Public Class frmChild
 
                             'Have to call using Invoke here because the new grid activity neeeds to be done on the MainUserInterface thread,
                             '   as it uses a handle to add controls to that thread
-                            GridResults = Me.RichTextBox_SQLresults.Invoke(DelegateNewGrid, "Results " & ResultSet.ToString, ResultSet)
-                            DisplayGridColumnHeaders(SQLDataReader)
+                            GridResults = Me.Invoke(DelegateNewGrid, "Results " & ResultSet.ToString, ResultSet)
+                            Me.Invoke(DelegateGridColumnHeaders, SQLDataReader)
                             'Display grid rows
                             Dim NoOfRecordsReturnedFromTheDB As Integer = 0
 
@@ -1179,7 +1188,7 @@ Public Class frmChild
                                         End If
                                     Next ColumnCounter
                                     'This bit refers to the MainUserInterface thread to do some code and waits for that code to complete
-                                    Me.TabControl_QueryResultsGrid.Invoke(DelegateGridColumnValues)
+                                    Me.Invoke(DelegateGridColumnValues)
 
                                     NoOfRecordsReturnedFromTheDB = NoOfRecordsReturnedFromTheDB + 1
 
@@ -1196,15 +1205,15 @@ Public Class frmChild
                                 ' header, capped at 30 rows. Example: 5 rows give 20 + 16 * 6 =
                                 ' 116; 30 or more rows give 516.
                                 If NoOfRecordsReturnedFromTheDB < 30 Then
-                                    GridResults_CurrentListView.Height = 20 + 16 * (NoOfRecordsReturnedFromTheDB + 1)
+                                    Me.Invoke(DelegateSizeGrid, 20 + 16 * (NoOfRecordsReturnedFromTheDB + 1), DockStyle.Top)
                                 Else
                                     'must be >=30 => make default 30: +20 for column heading +1 to make the last record a "complete" record i.e., not half cut off
-                                    GridResults_CurrentListView.Height = (31 * 16) + 20
+                                    Me.Invoke(DelegateSizeGrid, (31 * 16) + 20, DockStyle.Top)
                                 End If
                             End If
 
                             'always display a message per resultset
-                            Me.RichTextBox_Messages.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, vbNewLine)
+                            Me.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, vbNewLine)
 
                             'Display number of records affected?
                             'SQLDataReader.RecordsAffected returns total of Insert/Update/Deleted statements
@@ -1224,8 +1233,8 @@ Public Class frmChild
                                 str = "(" & Rows.ToString & " record(s) affected)"
                                 ' Invoke create a deadlock between the RichTextBoxAppendText and the MainUserInterface Thread
                                 '   Therefore changes at this point must be done via the MainUserInterface Thread, so I use DelegateRichTextBoxAppendText.
-                                Me.RichTextBox_SQLresults.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, str)
-                                Me.RichTextBox_Messages.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, vbNewLine & vbNewLine)
+                                Me.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, str)
+                                Me.Invoke(DelegateRichTextBoxAppendText, Me.RichTextBox_Messages, vbNewLine & vbNewLine)
                             End If
                         Loop Until SQLDataReader.NextResult = False
 
@@ -1240,7 +1249,7 @@ Public Class frmChild
             If ResultSet = 1 Then
                 ' A single grid fills the tab page. With several grids, each keeps its fitted
                 ' height and the page scrolls.
-                Me.GridResults_CurrentListView.Dock = DockStyle.Fill
+                Me.Invoke(DelegateSizeGrid, 0, DockStyle.Fill)
             End If
             'only set this if there was no error
             MainStatusResultText = "Execution Finished."
@@ -1256,7 +1265,7 @@ Public Class frmChild
             Next
             'Display Error on RichTextBox Messages
             Dim del As New Delegate_RichTextBox_AppendText_Exception(AddressOf RichTextBox_AppendText_Exception)
-            Me.RichTextBox_Messages.Invoke(del, Me.RichTextBox_Messages, Error_)
+            Me.Invoke(del, Me.RichTextBox_Messages, Error_)
 
         Catch Exception As System.Exception
             Dim Error_ As String
@@ -1264,13 +1273,13 @@ Public Class frmChild
 
             'Display Error Message to RichTextBox Messages
             Dim del As New Delegate_RichTextBox_AppendText_Exception(AddressOf RichTextBox_AppendText_Exception)
-            Me.RichTextBox_Messages.Invoke(del, Me.RichTextBox_Messages, Error_)
+            Me.Invoke(del, Me.RichTextBox_Messages, Error_)
 
         Finally
             Dim del As New Delegate_FinallyForGridQuery(AddressOf FinallyForGridQuery)
             ' Invoke blocks until FinallyForGridQuery finishes, so the count is released after the
             ' UI update.
-            Me.RichTextBox_SQLresults.Invoke(del)
+            Me.Invoke(del)
             '   Decrement threads running, so that the form can be closed once no threads are running
             Threading.Interlocked.Decrement(NumberOfThreadsRunning)
         End Try

@@ -81,11 +81,29 @@ Public Class QueryTests
                         Grids(1).Items(1).Selected = True
                         Assert.Equal("Row 2", Child.StatusBarPanel_CursorPosition.Text)
                     End Sub)
-            App.Execute(Child, "SELECT * FROM missing_table")
+            ' A window that opens in grid mode: the query thread changes its controls on the window's
+            ' own thread only, and its first run, whose last batch fails, ends with the error shown.
+            Dim OffThread As New List(Of String)
+            Dim GridMode As frmChild = App.Run(Function()
+                                                   App.Main.MenuItem_File_New.PerformClick()
+                                                   Dim Opened As frmChild = DirectCast(App.Main.ActiveMdiChild, frmChild)
+                                                   Dim UI As Threading.Thread = Threading.Thread.CurrentThread
+                                                   Dim Watch As EventHandler = Sub(Changed, E) If Threading.Thread.CurrentThread IsNot UI Then OffThread.Add(Changed.GetType.Name)
+                                                   AddHandler Opened.RichTextBox_Messages.TextChanged, Watch
+                                                   AddHandler Opened.TabControl_QueryResultsGrid.SelectedIndexChanged, Watch
+                                                   AddHandler Opened.TabPage_Grids.ControlAdded, Sub(Page, Added)
+                                                                                                      Watch(Page, Added)
+                                                                                                      AddHandler Added.Control.Invalidated, Sub(Grid, Area) Watch(Grid, Area)
+                                                                                                      AddHandler Added.Control.SizeChanged, Watch
+                                                                                                  End Sub
+                                                   Return Opened
+                                               End Function)
+            App.Execute(GridMode, "SELECT 'a' AS letter;" & vbLf & "GO" & vbLf & "SELECT * FROM missing_table")
             App.Run(Sub()
-                        Assert.Contains("Msg 208", Child.RichTextBox_Messages.Text)
-                        Assert.Same(Child.TabPage_Messages, Child.TabControl_QueryResultsGrid.SelectedTab)
+                        Assert.Contains("Msg 208", GridMode.RichTextBox_Messages.Text)
+                        Assert.Same(GridMode.TabPage_Messages, GridMode.TabControl_QueryResultsGrid.SelectedTab)
                     End Sub)
+            Assert.Empty(OffThread)
         End Using
     End Sub
 
