@@ -1456,6 +1456,8 @@ Public Class frmChild
 #Region " sub UpdateDatabaseNameAndCompatibilityLevel_UsingSQL "
 
     Private Sub UpdateDatabaseNameAndCompatibilityLevel_UsingSQL()
+        ' A command time-out closes the connection under Mono, and ServerVersion needs it open.
+        OpenConnection()
         'Get the Compatibility Level from SQL server
         If Me.SqlConnection.ServerVersion.Substring(0, 2) = "07" Then
             CompatibilityLevel = ""

@@ -129,6 +129,20 @@ Public Class QueryTests
     End Sub
 
     <Fact>
+    Public Sub ATimedOutQueryShowsItsErrorAndTheNextQueryRuns()
+        Using App As New Program
+            Dim Child As frmChild = App.Connect(Server)
+            App.Answer("Time Out", Program.Typing("1"))
+            App.Run(Sub() App.Main.MenuItem_CommandTimeOut.PerformClick())
+            Dim Text As String = App.Execute(Child, "WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n) SELECT count(*) FROM n")
+            ' Mono's SqlClient reports the time-out as a fatal error and closes the connection.
+            Assert.Contains("Class:20", Text)
+            Assert.Equal("Error Executing Query.", App.Run(Function() Child.StatusBarPanel_MainStatus.Text))
+            Assert.StartsWith("n" & vbLf & "7" & vbLf, App.Execute(Child, "SELECT 7 AS n"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResultsOptionsSetTheWindowAndAreRemembered()
         Using App As New Program
             Dim Child As frmChild = App.Connect(Server)

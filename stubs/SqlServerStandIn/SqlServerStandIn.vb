@@ -121,7 +121,8 @@ Class Session
                     Queue.Add(Tuple.Create(Type, Request))
                 End If
             Loop
-        Catch ' the client has gone
+        Catch ' the client has gone, and with it the statement it left running
+            If Db IsNot Nothing Then Interlocked.Exchange(Cancelled, 1) : raw.sqlite3_interrupt(Db.Handle)
         Finally
             Queue.CompleteAdding()
             Worker?.Join()
