@@ -778,15 +778,23 @@ Public Class frmChild
     End Sub
 
     Private Sub RichTextBox_AppendText(ByVal RichTextBox As RichTextBox, ByVal Text As String)
-        ' AppendText moves the caret and scrolls to the end. Replacing Text keeps the view at the
-        ' top.
+        ' AppendText moves the caret and scrolls to the end. Putting the caret back where it was
+        ' afterwards brings the view back there, at the top unless the user moved it. Update paints
+        ' the added rows first: under Mono a repaint still pending when the view jumps back is moved
+        ' along with it, and then every line down to the end is drawn again. Mono raises
+        ' SelectionChanged before the view moves back, so ScrollToCaret raises it once more for the
+        ' status bar's Line and Col.
         If Me.ScrollRecordsAsReceived Then
             'scroll at the same time
             RichTextBox.AppendText(Text)
 
         Else
             'dont scroll
-            RichTextBox.Text = RichTextBox.Text & Text
+            Dim SelectionStart As Integer = RichTextBox.SelectionStart
+            RichTextBox.AppendText(Text)
+            RichTextBox.Update()
+            RichTextBox.Select(SelectionStart, 0)
+            RichTextBox.ScrollToCaret()
 
         End If
     End Sub

@@ -33,6 +33,7 @@ Public Class QueryTests
             Assert.Equal("a,b" & vbLf & "1,(NULL)" & vbLf & vbLf & vbLf & vbLf, App.Execute(Child, "SELECT 1 AS a, NULL AS b"))
             App.Run(Sub() App.Main.MenuItem_Results_TextDelimter_Space.PerformClick())
             Assert.Equal("c d" & vbLf & "3 4" & vbLf & vbLf & vbLf & vbLf, App.Execute(Child, "SELECT 1 AS a; SELECT 3 AS c, 4 AS d", "SELECT 3 AS c, 4 AS d"))
+            Assert.Equal(0, App.Run(Function() Child.RichTextBox_SQLresults.SelectionStart))
         End Using
     End Sub
 
@@ -172,6 +173,7 @@ Public Class QueryTests
             App.Run(Sub()
                         Assert.Equal(5, [Global].Registry.TextBufferRecords)
                         Assert.Equal(7, Child.SqlCommand.CommandTimeout)
+                        Assert.Equal(Child.RichTextBox_SQLresults.TextLength, Child.RichTextBox_SQLresults.SelectionStart)
                     End Sub)
         End Using
     End Sub
