@@ -112,8 +112,7 @@ Class Session
             Do
                 Request = ReadMessage(Type, Status)
                 If Type = 6 Then
-                    Interlocked.Exchange(Cancelled, 1)
-                    raw.sqlite3_interrupt(Db.Handle)
+                    Interrupt()
                     Queue.Add(Tuple.Create(Type, CType(Nothing, Byte())))
                 Else
                     ' Status 0x08 or 0x10: the connection pool resets the session before reuse.
@@ -122,13 +121,19 @@ Class Session
                 End If
             Loop
         Catch ' the client has gone, and with it the statement it left running
-            If Db IsNot Nothing Then Interlocked.Exchange(Cancelled, 1) : raw.sqlite3_interrupt(Db.Handle)
+            If Db IsNot Nothing Then Interrupt()
         Finally
             Queue.CompleteAdding()
             Worker?.Join()
             Db?.Dispose()
             Client.Close()
         End Try
+    End Sub
+
+    ''' <summary>Stops the statement that is running, on Attention or when the client has gone.</summary>
+    Private Sub Interrupt()
+        Interlocked.Exchange(Cancelled, 1)
+        raw.sqlite3_interrupt(Db.Handle)
     End Sub
 
     Private Sub Work()
