@@ -1339,10 +1339,12 @@ Public Class frmChild
 #Region " sub frmChild_Closed "
 
     ''' <summary>
-    ''' Runs once per closed window, so the MDI connection count drops by one each time.
+    ''' Runs once per closed window, so the MDI connection count drops by one each time. The main
+    ''' window's status bar, menus and toolbar follow once the window has gone.
     ''' </summary>
     Private Sub frmChild_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         frmMDI.NoOfConnections -= 1
+        frmMDI.BeginInvoke(New EventHandler(AddressOf frmMDI.frmMDI_MdiChildActivate), frmMDI, EventArgs.Empty)
     End Sub
 
 #End Region

@@ -809,10 +809,10 @@ Public Class frmMDI
     '**** This sub manages changing of the status indicators
     '**********************************************************************************************************
 
-    Private Sub frmMDI_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MdiChildActivate
+    Public Sub frmMDI_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MdiChildActivate
 
-        ' Also runs when a window closes, so both subs must cope with ActiveMdiChild being
-        ' Nothing.
+        ' Also runs when a window closes (frmChild_Closed has it run, as Mono raises no
+        ' MdiChildActivate then), so both subs must cope with ActiveMdiChild being Nothing.
         UpdateStatusBar()
         EnableDisable_Menus_And_ToolBarButtons()
 

@@ -80,6 +80,18 @@ Public Class ConnectTests
                         App.Main.MenuItem_Window_Cascade.PerformClick()
                         Assert.NotEqual(First.Top, Second.Top)
                         Assert.NotEqual(First.Left, Second.Left)
+                        Second.Close()
+                    End Sub)
+            ' Mono raises no MdiChildActivate when a window closes.
+            App.WaitFor(Function() App.Main.StatusBarPanel_Connections.Text = "Connections:1")
+            App.Run(Sub()
+                        Assert.Equal(First.Text, App.Main.StatusBarPanel_FileName.Text)
+                        First.Close()
+                    End Sub)
+            App.WaitFor(Function() App.Main.StatusBarPanel_Connections.Text = "Connections:0")
+            App.Run(Sub()
+                        Assert.Equal("", App.Main.StatusBarPanel_FileName.Text)
+                        Assert.False(App.Main.MenuItem_Edit.Enabled Or App.Main.MenuItem_Query.Enabled Or App.Main.MenuItem_Results.Enabled Or App.Main.MenuItem_Window.Enabled)
                     End Sub)
         End Using
     End Sub
