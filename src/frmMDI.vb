@@ -719,6 +719,9 @@ Public Class frmMDI
     Public Sub EnableDisable_Menus_And_ToolBarButtons()
         EnableDisable_ToolBarButtons()
         EnableDisable_Menus()
+        ' Mono raises no MdiChildActivate for a click or a Window list choice; the query windows'
+        ' Enter handlers call this sub, so the status bar follows the active window here too.
+        UpdateStatusBar()
     End Sub
 
 

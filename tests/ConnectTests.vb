@@ -80,6 +80,11 @@ Public Class ConnectTests
                         App.Main.MenuItem_Window_Cascade.PerformClick()
                         Assert.NotEqual(First.Top, Second.Top)
                         Assert.NotEqual(First.Left, Second.Left)
+                        ' Window > 1 from the list, which Mono fills as it draws it; it raises no MdiChildActivate.
+                        Dim List As MenuItem = App.Main.MenuItem_Window_MDIList
+                        List.GetType.GetMethod("PopulateWindowMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, Nothing)
+                        List.MenuItems.Cast(Of MenuItem)().Single(Function(I) I.Text.EndsWith(First.Text)).PerformClick()
+                        Assert.Equal(First.Text, App.Main.StatusBarPanel_FileName.Text)
                         Second.Close()
                     End Sub)
             ' Mono raises no MdiChildActivate when a window closes.
