@@ -1344,7 +1344,7 @@ Public Class frmChild
     ''' </summary>
     Private Sub frmChild_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         frmMDI.NoOfConnections -= 1
-        frmMDI.BeginInvoke(New EventHandler(AddressOf frmMDI.frmMDI_MdiChildActivate), frmMDI, EventArgs.Empty)
+        frmMDI.BeginInvoke(New MethodInvoker(AddressOf frmMDI.EnableDisable_Menus_And_ToolBarButtons))
     End Sub
 
 #End Region

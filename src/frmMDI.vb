@@ -220,7 +220,6 @@ Public Class frmMDI
 
         ShowHideToolBar()
         EnableDisable_Menus_And_ToolBarButtons()
-        UpdateStatusBar()
 
         ' Called for its effect on the Registration menu and the background; the result is not
         ' used.
@@ -719,8 +718,8 @@ Public Class frmMDI
     Public Sub EnableDisable_Menus_And_ToolBarButtons()
         EnableDisable_ToolBarButtons()
         EnableDisable_Menus()
-        ' Mono raises no MdiChildActivate for a click or a Window list choice; the query windows'
-        ' Enter handlers call this sub, so the status bar follows the active window here too.
+        ' Mono raises no MdiChildActivate for a click, a Window list choice or a close; the query
+        ' windows' Enter and Closed handlers call this sub, so the status bar follows them here.
         UpdateStatusBar()
     End Sub
 
@@ -812,11 +811,10 @@ Public Class frmMDI
     '**** This sub manages changing of the status indicators
     '**********************************************************************************************************
 
-    Public Sub frmMDI_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MdiChildActivate
+    Private Sub frmMDI_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MdiChildActivate
 
-        ' Also runs when a window closes (frmChild_Closed has it run, as Mono raises no
-        ' MdiChildActivate then), so both subs must cope with ActiveMdiChild being Nothing.
-        UpdateStatusBar()
+        ' Also runs when a window closes, so the subs it calls must cope with ActiveMdiChild being
+        ' Nothing.
         EnableDisable_Menus_And_ToolBarButtons()
 
     End Sub
