@@ -419,10 +419,11 @@ Public Class frmChild
 
     ''' <summary>
     ''' start and PreviousControlFoundIn are Static, so the search position survives between calls.
-    ''' A call without Modified searches from one past the last match. A miss sets start to -1, so
-    ''' the next call begins again at 0 and the search wraps to the top.
+    ''' A call without Modified searches from one past the last match, or from ResumeAt, the end of
+    ''' a replacement, so that a replacement holding the search text is not found again. A miss
+    ''' sets start to -1, so the next call begins again at 0 and the search wraps to the top.
     ''' </summary>
-    Public Function FindMyText(ByVal text As String, ByVal Modified As Boolean) As Boolean
+    Public Function FindMyText(ByVal text As String, ByVal Modified As Boolean, Optional ByVal ResumeAt As Integer = -1) As Boolean
         Static start As Integer = 0
         Static PreviousControlFoundIn As String = ""
 
@@ -434,7 +435,7 @@ Public Class frmChild
         If Modified Then
             start = 0
         Else
-            start += 1
+            start = If(ResumeAt < 0, start + 1, ResumeAt)
         End If
 
         If text.Length > 0 Then
@@ -469,8 +470,9 @@ Public Class frmChild
         Dim RichTextBox As RichTextBox = CType(Me.ActiveControl, RichTextBox)
         ' Option Compare Text makes this comparison ignore case, so a match found by Find is
         ' replaced whatever its case.
-        If RichTextBox.SelectedText = FindWhat Then RichTextBox.SelectedText = ReplaceWith
-        Call FindMyText(FindWhat, Modified)
+        Dim ResumeAt As Integer = -1
+        If RichTextBox.SelectedText = FindWhat Then RichTextBox.SelectedText = ReplaceWith : ResumeAt = RichTextBox.SelectionStart
+        Call FindMyText(FindWhat, Modified, ResumeAt)
     End Sub
 
 #End Region
@@ -498,8 +500,8 @@ Public Class frmChild
 
         Modified = True
         ' The first call passes Modified = True to restart from the top. Later calls continue
-        ' after the last replacement.
-        Do While FindMyText(FindWhat, Modified)
+        ' after the last replacement, where the caret stands.
+        Do While FindMyText(FindWhat, Modified, RichTextBox.SelectionStart)
             RichTextBox.SelectedText = ReplaceWith
             Modified = False
         Loop
@@ -1712,12 +1714,14 @@ Public Class frmChild
                               SQLError.Message
             End If
 
-            ' Follows the current results mode: text mode writes into the results box, grid mode
-            ' into Messages.
+            ' Follows the current results mode: text mode writes into the results box, after the rows
+            ' received before it, grid mode into Messages. The query thread raises this event, so
+            ' the text goes through the window's own thread.
             If Me.ResultsAsText Then
-                Me.RichTextBox_SQLresults.AppendText(SQLmessage)
+                Me.TextQueryResultsCacheFlush()
+                Me.Invoke(New Delegate_RichTextBox_AppendText(AddressOf RichTextBox_AppendText), Me.RichTextBox_SQLresults, SQLmessage)
             Else
-                Me.RichTextBox_Messages.AppendText(SQLmessage)
+                Me.Invoke(New Delegate_RichTextBox_AppendText(AddressOf RichTextBox_AppendText), Me.RichTextBox_Messages, SQLmessage)
             End If
         Next SQLError
 

@@ -79,6 +79,15 @@ Public Class EditTests
                         Box.Select(0, 5)
                         Dialog.buReplaceAll.PerformClick()
                         Assert.Equal("x x ab", Box.Text)
+                        ' A replacement holding the search text is passed over, one at a time or all at once.
+                        Dialog.TextBox_ReplaceWith.Text = "[ab]"
+                        Box.Text = "ab ab"
+                        Box.Select(0, 2)
+                        Dialog.buReplace.PerformClick()
+                        Assert.Equal(5, Box.SelectionStart)
+                        Box.Select(0, 0)
+                        Dialog.buReplaceAll.PerformClick()
+                        Assert.Equal("[[ab]] [ab]", Box.Text)
                     End Sub)
         End Using
     End Sub

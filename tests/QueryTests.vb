@@ -12,9 +12,15 @@ Public Class QueryTests
     Public Sub TextResultsShowEachResultSetWithRowCountsNullsAndMessages()
         Using App As New Program
             Dim Child As frmChild = App.Connect(Server)
+            ' The PRINT text comes on the query thread, and is shown on the window's, after the rows.
+            Dim OffThread As Boolean = False
+            App.Run(Sub()
+                        Dim UI As Threading.Thread = Threading.Thread.CurrentThread
+                        AddHandler Child.RichTextBox_SQLresults.TextChanged, Sub() OffThread = OffThread OrElse Threading.Thread.CurrentThread IsNot UI
+                    End Sub)
             Dim Text As String = App.Execute(Child, "CREATE TABLE IF NOT EXISTS t5(a, b); DELETE FROM t5; INSERT INTO t5 VALUES (1, NULL), (2, 'x'); SELECT a, b FROM t5; PRINT 'done'")
-            Assert.Contains("a" & vbTab & "b" & vbLf & "1" & vbTab & "(NULL)" & vbLf & "2" & vbTab & "x" & vbLf & vbLf & "(2 row(s) affected)", Text)
-            Assert.Contains("done", Text)
+            Assert.Contains("a" & vbTab & "b" & vbLf & "1" & vbTab & "(NULL)" & vbLf & "2" & vbTab & "x" & vbLf & vbLf & "(2 row(s) affected)" & vbLf & vbLf & vbLf & "done", Text)
+            Assert.False(OffThread)
             App.Run(Sub()
                         Assert.Equal("Execution Finished.", Child.StatusBarPanel_MainStatus.Text)
                         Assert.Equal("2 rows", Child.StatusBarPanel_NumberOfRows.Text)
@@ -99,9 +105,10 @@ Public Class QueryTests
                                                                                                   End Sub
                                                    Return Opened
                                                End Function)
-            App.Execute(GridMode, "SELECT 'a' AS letter;" & vbLf & "GO" & vbLf & "SELECT * FROM missing_table")
+            App.Execute(GridMode, "SELECT 'a' AS letter; PRINT 'printed';" & vbLf & "GO" & vbLf & "SELECT * FROM missing_table")
             App.Run(Sub()
                         Assert.Contains("Msg 208", GridMode.RichTextBox_Messages.Text)
+                        Assert.Contains("printed", GridMode.RichTextBox_Messages.Text)
                         Assert.Same(GridMode.TabPage_Messages, GridMode.TabControl_QueryResultsGrid.SelectedTab)
                     End Sub)
             Assert.Empty(OffThread)
