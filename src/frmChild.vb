@@ -49,7 +49,14 @@ Public Class frmChild
         Me.New(WindowNumber, ConnectionString, RequiredDatabase)
 
         'Load File
-        Me.richtextbox_SQLquery.LoadFile(FileName, RichTextBoxStreamType.PlainText)
+        Try
+            Me.richtextbox_SQLquery.LoadFile(FileName, RichTextBoxStreamType.PlainText)
+        Catch e As System.Exception
+            ' Shown here as a failed connection is, since the caller opens no window and says nothing.
+            MsgBox(e.Message, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error Opening Query")
+            Me.SqlConnection.Close()
+            Throw
+        End Try
 
         For Each line As String In Me.richtextbox_SQLquery.Lines
         Next

@@ -41,6 +41,14 @@ Public Class FileTests
                         Assert.Equal("SELECT 2 AS b", Opened.richtextbox_SQLquery.Text)
                         Assert.EndsWith(" - " & File, Opened.Text)
                     End Sub)
+            ' A recent file that is gone: the error is shown and no window opens.
+            IO.File.Delete(File)
+            App.Answer("multiple copies")
+            Dim Failure As Func(Of String) = App.Answer("Could not open")
+            Dim Windows As Integer = App.Run(Function() App.Main.MdiChildren.Length)
+            App.Run(Sub() App.Main.MenuItem_RecentFiles.MenuItems(0).PerformClick())
+            Assert.Contains(File, Failure())
+            Assert.Equal(Windows, App.Run(Function() App.Main.MdiChildren.Length))
         End Using
     End Sub
 
