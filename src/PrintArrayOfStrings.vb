@@ -28,6 +28,8 @@ Public Class PrintArrayOfStrings
         'when not printing font is passed, we use a default
         'is simply calls the alternate constructor passing a default value of Arial 10pt.
         Me.New(ArrayOfStrings, New Font("Arial", 10))
+        ' Printing is over once the constructor has run, so the default font can go.
+        pPrintFont.Dispose()
     End Sub
     '-------------------------------------------------------------------------------------------
     Public Sub New(ByVal ArrayOfStrings() As String, ByVal PrintFont As Font)
@@ -49,11 +51,12 @@ Public Class PrintArrayOfStrings
         ' Printing runs inside the constructor: Print returns only after every PrintPage event has
         ' run, so creating the object is the whole print job.
         Try
-            Dim pd As New PrintDocument
-            ' The handler must be attached before Print, since Print raises the PrintPage events
-            ' itself.
-            AddHandler pd.PrintPage, AddressOf PrintPage
-            pd.Print()
+            Using pd As New PrintDocument
+                ' The handler must be attached before Print, since Print raises the PrintPage events
+                ' itself.
+                AddHandler pd.PrintPage, AddressOf PrintPage
+                pd.Print()
+            End Using
         Catch ex As Exception
             ' Printing errors are shown here and not rethrown, so the constructor still completes
             ' normally.
@@ -98,7 +101,7 @@ Public Class PrintArrayOfStrings
             MyY = MyTop + (MyRowNumber * pPrintFont.GetHeight(ev.Graphics))
 
             'this overload is the easiest to use
-            ev.Graphics.DrawString(MyCurrentText, pPrintFont, Brushes.Black, MyX, MyY, New StringFormat)
+            ev.Graphics.DrawString(MyCurrentText, pPrintFont, Brushes.Black, MyX, MyY)
 
             'we increment our location of print now so that the next text print location
             'is available too.

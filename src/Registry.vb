@@ -36,9 +36,10 @@ Public Class Registry
             SubKey = cSubKey & SubKey
             Dim tmpRegistryKey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SubKey)
             Value = tmpRegistryKey.GetValue(ValueName)
-            ' Comparing late-bound with Nothing also matches an empty string or a stored 0, so
-            ' those read back as the default; a Command Time Out of 0 returns 30.
-            If Value = Nothing Then Value = DefaultValue
+            tmpRegistryKey.Close()
+            ' A missing value or an empty string reads back as the default; a stored 0 is kept, so
+            ' a Command Time Out of 0 stays 0.
+            If Value Is Nothing OrElse Value.Equals("") Then Value = DefaultValue
         Catch
             Value = DefaultValue
         End Try
@@ -50,6 +51,7 @@ Public Class Registry
         If tmpRegistryKey Is Nothing Then tmpRegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(SubKey)
         ' A Nothing value writes nothing and leaves whatever was stored before.
         If Value IsNot Nothing Then tmpRegistryKey.SetValue(ValueName, Value)
+        tmpRegistryKey.Close()
     End Sub
     '****************************************************************
     Private Sub LoadRegistryIntoMemory()

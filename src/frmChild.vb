@@ -965,9 +965,9 @@ Public Class frmChild
             Dim Error_ As String
             For Each SqlExErrObj In CType(e, SqlException).Errors
                 With SqlExErrObj
-                    Error_ = vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
+                    Error_ &= vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
                         "Class:" & .Class.ToString & ", Msg " & .Number.ToString & ", State " & .State.ToString & ", Line " & .LineNumber.ToString & vbNewLine & _
-                        e.Message
+                        .Message
                 End With
             Next
             Dim del As New Delegate_RichTextBox_AppendText_Exception(AddressOf RichTextBox_AppendText_Exception)
@@ -1022,6 +1022,7 @@ Public Class frmChild
         Me.RichTextBox_SQLresults.Clear()
         ' Removes the grids and splitters of the previous run.
         Me.TabPage_Grids.Controls.Clear()
+        Me.GridResults_CurrentListView = Nothing
 
         'Issue Query in seperate thread
         QueryThread = New System.Threading.Thread(AddressOf Thread_IssueQuery_ResultsInGrids)
@@ -1275,9 +1276,9 @@ Public Class frmChild
             Dim Error_ As String
             For Each Errobj In CType(e, SqlException).Errors
                 With Errobj
-                    Error_ = vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
+                    Error_ &= vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
                         "Class:" & .Class.ToString & ", Msg " & .Number.ToString & ", State " & .State.ToString & ", Line " & .LineNumber.ToString & vbNewLine & _
-                        e.Message
+                        .Message
                 End With
             Next
             'Display Error on RichTextBox Messages
@@ -1505,7 +1506,7 @@ Public Class frmChild
         Dim Seconds As String
 
         DifTimeSpan = Now.Subtract(QueryStartedAt)
-        Hours = Convert.ToInt32(DifTimeSpan.TotalHours)
+        Hours = Convert.ToInt32(Math.Floor(DifTimeSpan.TotalHours))
 
         Minutes = DifTimeSpan.Minutes.ToString
         ' Pads to two digits, so 5 minutes shows as "05".
@@ -1555,9 +1556,9 @@ Public Class frmChild
 
 #End Region
 
-#Region " sub RichTextBox_Messages_SystemColorsChanged "
+#Region " sub RichTextBox_Messages_SelectionChanged "
 
-    Private Sub RichTextBox_Messages_SystemColorsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RichTextBox_Messages.SystemColorsChanged
+    Private Sub RichTextBox_Messages_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RichTextBox_Messages.SelectionChanged
         Call RichTextBox_UpdateLineColumn(Me.RichTextBox_Messages)
     End Sub
 

@@ -21,6 +21,7 @@ Public Class frmConnectToSQLserver
     ' found, or "(Local)" when no service matched.
     If ComboBox_SQLservers.Text.Length = 0 Then ComboBox_SQLservers.SelectedIndex = 0
 
+    MyBase.OnLoad(e)
   End Sub
 
   Private Sub frmConnectToSQLserver_Closed(ByVal sender As Object, ByVal e As System.EventArgs) _
