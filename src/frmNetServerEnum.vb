@@ -26,23 +26,23 @@ Public Class frmNetServerEnum
     Private m_ServerName As String
     Private m_NumberOfServers As Integer
 
-    Private Declare Function NetServerEnum Lib "Netapi32.dll" Alias "NetServerEnum" _
-    (ByVal ServerName As String, ByVal level As Long, ByRef lBufPtr As Long, _
-     ByRef prefMaxLen As Long, ByRef entriesRead As Long, ByRef totalEntries As Long, _
-     ByVal ServerType As Long, ByVal Domain As String, ByVal resume_handle As Long) As Long
+    Private Declare Unicode Function NetServerEnum Lib "Netapi32.dll" Alias "NetServerEnum" _
+    (ByVal ServerName As String, ByVal level As Integer, ByRef lBufPtr As IntPtr, _
+     ByVal prefMaxLen As Integer, ByRef entriesRead As Integer, ByRef totalEntries As Integer, _
+     ByVal ServerType As Integer, ByVal Domain As String, ByVal resume_handle As IntPtr) As Integer
 
     ''' <summary>
     ''' Field order must match the level 100 record, because records are copied out of the API
     ''' buffer by raw memory moves.
     ''' </summary>
     Private Structure SERVER_INFO_100
-        Dim sv100_platform_id As Long
-        Dim sv100_name As Long
+        Dim sv100_platform_id As Integer
+        Dim sv100_name As IntPtr
     End Structure
 
     Private Declare Sub RtlMoveMemory Lib "kernel32" _
             (ByRef hpvDest As SERVER_INFO_100, _
-             ByVal hpvSource As Integer, _
+             ByVal hpvSource As IntPtr, _
              ByVal cbCopy As Integer)
 
     Private Structure NETRESOURCE
@@ -80,17 +80,15 @@ Public Class frmNetServerEnum
           (ByRef hpvDest As NETRESOURCE, _
            ByVal hpvSource As Integer, _
            ByVal cbCopy As Integer)
-    Private Declare Function NetApiBufferFree Lib "Netapi32.dll" (ByVal lpBuffer As Long) As Long
+    Private Declare Function NetApiBufferFree Lib "Netapi32.dll" (ByVal lpBuffer As IntPtr) As Integer
 
     Private Sub Button_ListServers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ListServers.Click
         ' The Finally below restores the cursor even when EnumSQLServers raises an error.
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-        Dim iToggle As VariantType
         Try
             ' Cleared first so repeated clicks do not pile up earlier results.
             Me.ListBox_SQLservers.Items.Clear()
             EnumSQLServers()
-            Me.ListBox_SQLservers.Items.Add(iToggle)
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
@@ -103,13 +101,13 @@ Public Class frmNetServerEnum
         Dim abBuffer(99) As Byte
         m_ServerName = ""
         m_ServerName = vbNullChar 'Local Machine
-        Dim lBufPtr As Long
+        Dim lBufPtr As IntPtr
         Dim dwError As Long
         Dim EntriesRead As Long
         Dim TotalEntries As Long
         Dim ResumeHandle As Long
         Dim ServerName As String
-        Dim ppBuff As Long
+        Dim ppBuff As IntPtr
         Dim ptrPostStrAdr As Integer
         Dim ServerInfoStruct As SERVER_INFO_100
         Dim ServerGroupStruct As NETRESOURCE
@@ -123,7 +121,7 @@ Public Class frmNetServerEnum
         Dim lThisServerLen As Long
         Dim lThisStringLen As Long
         Dim lLastServerLen As Long
-        Dim lPrefLen As Long
+        Dim lPrefLen As Long = -1 'MAX_PREFERRED_LENGTH: the API allocates room for every entry
         Dim lindent As Long
         Dim lFirstEnt As Long
         Dim lServerEnum As Long
@@ -136,14 +134,14 @@ Public Class frmNetServerEnum
         Dim EntriesRetreived As Long
         Dim aryAllServers() As Object
 
-        Dim strServerName As String = CStr(0)
+        Dim strServerName As String = Nothing 'Local Machine
         Dim intServerType As Long = SV_TYPE_SQLSERVER
-        Dim lSQLDomain As String = CStr(0)
+        Dim lSQLDomain As String = Nothing 'Primary Domain
         Dim lngResult As Long
 
-        NetServerEnum(strServerName, 100, lBufPtr, _
+        lngResult = NetServerEnum(strServerName, 100, lBufPtr, _
                           lPrefLen, EntriesRetreived, TotalEntries, _
-                          intServerType, lSQLDomain, 0)
+                          intServerType, lSQLDomain, IntPtr.Zero)
 
         If lngResult = NERR_Success Then
             ' This is the total the API reports, which may exceed the entries returned in this
@@ -151,19 +149,19 @@ Public Class frmNetServerEnum
             m_NumberOfServers = TotalEntries
             ppBuff = lBufPtr
             ' Records sit back to back, so the third one starts at lBufPtr + 2 *
-            ' Len(ServerInfoStruct).
+            ' Marshal.SizeOf(ServerInfoStruct).
             For I = 0 To EntriesRetreived - 1
                 ReDim Preserve aryAllServers(I)
                 strControl = vbNullString
-                RtlMoveMemory(ServerInfoStruct, ppBuff, Len(ServerInfoStruct))
+                RtlMoveMemory(ServerInfoStruct, ppBuff, Marshal.SizeOf(ServerInfoStruct))
                 'Retrieve the SQL Server's name from the namespace.
                 aryAllServers(I) = PointerToString(ServerInfoStruct.sv100_name)
-                ListBox_SQLservers.Items.Add("AA " & PointerToString(ServerInfoStruct.sv100_name))
-                ppBuff = ppBuff + Len(ServerInfoStruct)
+                ListBox_SQLservers.Items.Add(PointerToString(ServerInfoStruct.sv100_name))
+                ppBuff = ppBuff + Marshal.SizeOf(ServerInfoStruct)
             Next
             ' Freed only after the loop, because each sv100_name points into this buffer and
             ' must be copied out first.
-            If lBufPtr <> 0 Then NetApiBufferFree(lBufPtr)
+            If lBufPtr <> IntPtr.Zero Then NetApiBufferFree(lBufPtr)
             If TotalEntries = 0 Then
                 ReDim Preserve aryAllServers(I)
                 aryAllServers(0) = "No SQL Servers Found"
@@ -171,7 +169,7 @@ Public Class frmNetServerEnum
             End If
             EnumSQLServers = aryAllServers
         Else
-            If lBufPtr <> 0 Then NetApiBufferFree(lBufPtr)
+            If lBufPtr <> IntPtr.Zero Then NetApiBufferFree(lBufPtr)
             ' Each known code gets its own error number, and any other code is put into the
             ' message.
             Select Case lngResult
@@ -184,11 +182,10 @@ Public Class frmNetServerEnum
             End Select
         End If
     End Function
-    Private Function PointerToString(ByRef p As Integer) As String
-        Dim s As String
-        ' Padded with nulls so that TrimEnd leaves exactly the copied name.
-        s = New String(vbNullChar, 255)
-        CopyPointer2String(s, p)
-        Return (s.TrimEnd(vbNullChar))
+    ''' <summary>
+    ''' The names in the buffer are Unicode strings.
+    ''' </summary>
+    Private Function PointerToString(ByVal p As IntPtr) As String
+        Return Marshal.PtrToStringUni(p)
     End Function
 End Class

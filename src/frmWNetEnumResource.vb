@@ -47,8 +47,8 @@ Public Class frmWNetEnumResource
             ByVal lpNameBuf As String, _
             ByVal nNameBufSize As Integer) As Integer
     ''' <summary>
-    ''' Checked only when each level starts. Once it is True, no new level is enumerated, but the
-    ''' entries already fetched for the current level are still listed.
+    ''' Checked only when each level or batch starts. Once it is True, no new level or batch is
+    ''' enumerated, but the entries already fetched for the current batch are still listed.
     ''' </summary>
     Public fStop As Boolean
 
@@ -135,7 +135,11 @@ Public Class frmWNetEnumResource
         End If
 
     End Sub
-    Private Sub RecurseNetworkLevels(ByVal lngEnumHandle As Integer)
+    ''' <summary>
+    ''' Lists one batch of the level's entries, then calls itself with NextBatch for the rest of the
+    ''' level, until WNetEnumResource answers ERROR_NO_MORE_ITEMS (259), which then is not listed.
+    ''' </summary>
+    Private Sub RecurseNetworkLevels(ByVal lngEnumHandle As Integer, Optional ByVal NextBatch As Boolean = False)
 
         Dim Count As Integer
         Dim loop1 As Integer
@@ -147,6 +151,7 @@ Public Class frmWNetEnumResource
         Dim pTmp As Integer
         Dim nrArray() As NETRESOURCE
         Dim fReturn As Boolean
+        Dim hLevel As Integer = lngEnumHandle
 
         'Get some resources here (networks, domains, machines, or shares)
 
@@ -210,7 +215,7 @@ Public Class frmWNetEnumResource
             ' a failure of the enumeration call itself.
             lngLenError = FormatMessage(FORMAT_MESSAGE_FROM_SYSTEM, 0, _
                 lngResult, 0, strError, 255, 0)
-            ListBox_SQLservers.Items.Add("AA: " + strError.Trim)
+            If Not (NextBatch AndAlso 259 = lngResult) Then ListBox_SQLservers.Items.Add("AA: " + strError.Trim)
 
             If 0 <> pBuf Then
                 GlobalFree(pBuf)
@@ -241,7 +246,8 @@ Public Class frmWNetEnumResource
                 If RESOURCEUSAGE_CONTAINER = (nrArray(loop1).dwUsage And _
                                 RESOURCEUSAGE_CONTAINER) Then
                     ' This reuses the parameter for the child handle. The caller holds its own
-                    ' copy, so its close call is not affected.
+                    ' copy, so its close call is not affected, and hLevel keeps this level's for its
+                    ' next batch.
                     lngEnumHandle = GetNetworkHandle(nrArray(loop1), False)
                     If 0 <> lngEnumHandle Then
                         RecurseNetworkLevels(lngEnumHandle)
@@ -256,6 +262,7 @@ Public Class frmWNetEnumResource
             If 0 <> pBuf Then
                 GlobalFree(pBuf)
             End If
+            RecurseNetworkLevels(hLevel, True)
         End If
     End Sub
 
@@ -372,10 +379,10 @@ Public Class frmWNetEnumResource
                     strErrRep = Space(255)
                     lngLenError = FormatMessage(FORMAT_MESSAGE_FROM_SYSTEM, 0, _
                         lngResult, 0, strErrRep, 255, 0)
-                    ' This drops the last three characters of the trimmed message. If the text is
-                    ' shorter than three characters, Left gets a negative length and throws.
+                    ' This drops the last three characters of the trimmed message, and leaves a
+                    ' shorter text, such as none at all, empty.
                     ListBox_SQLservers.Items.Add("FF: " + _
-                    Strings.Left(Trim(strErrRep), Len(Trim(strErrRep)) - 3))
+                    Strings.Left(Trim(strErrRep), Math.Max(0, Len(Trim(strErrRep)) - 3)))
             End Select
 
             ' Any failure returns 0, and callers take 0 to mean there is no handle to recurse into
