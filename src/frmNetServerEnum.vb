@@ -62,18 +62,13 @@ Public Class frmNetServerEnum
          ByVal cbCopy As Integer)
 
     ''' <summary>
-    ''' Two aliases of lstrcpyA exist because each Declare fixes which argument is the pointer
-    ''' and which is the string.
+    ''' An alias of lstrcpyA, whose Declare fixes that the first argument is the pointer and the
+    ''' second the string.
     ''' </summary>
     Private Declare Function CopyString2Pointer Lib "kernel32" _
             Alias "lstrcpyA" _
                (ByVal NewString As Integer, _
                 ByVal OldString As String) As Integer
-
-    Private Declare Function CopyPointer2String Lib "kernel32" _
-            Alias "lstrcpyA" _
-               (ByVal NewString As String, _
-                ByVal OldString As Integer) As Integer
 
     Private Declare Sub CopyMemory Lib "kernel32" _
        Alias "RtlMoveMemory" _
