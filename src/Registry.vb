@@ -124,7 +124,7 @@ Public Class Registry
         ' Every file is written, even past MaximumNumberOfRecentFiles.
         For i As Integer = 0 To RecentFiles.Count - 1
             tmpRecentFilesName = "RecentFile" & Str(i)
-            tmpRecentFile = CType(RecentFiles(i), String)
+            tmpRecentFile = RecentFiles(i)
             WriteRegistry("\Last State\IO\Recent Files", tmpRecentFilesName, tmpRecentFile)
         Next
         '********************************

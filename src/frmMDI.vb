@@ -275,7 +275,7 @@ Public Class frmMDI
         NewChild = IsFileAlreadyOpen(OpenFileDialog_SQLquery.FileName)
         If Not NewChild Is Nothing Then
             mr = MsgBox("You will be editing multiple copies of the file:" & OpenFileDialog_SQLquery.FileName, MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation, "Open Query")
-            If CInt(mr) <> CInt(MsgBoxResult.Ok) Then Exit Sub
+            If mr <> MsgBoxResult.Ok Then Exit Sub
         End If
 
         Cursor = Cursors.WaitCursor
