@@ -93,39 +93,14 @@ Public Class frmNetServerEnum
     ''' fails.
     ''' </summary>
     Public Function EnumSQLServers()
-        Dim abBuffer(99) As Byte
         m_ServerName = ""
         m_ServerName = vbNullChar 'Local Machine
         Dim lBufPtr As IntPtr
-        Dim dwError As Long
-        Dim EntriesRead As Long
         Dim TotalEntries As Long
-        Dim ResumeHandle As Long
-        Dim ServerName As String
         Dim ppBuff As IntPtr
-        Dim ptrPostStrAdr As Integer
         Dim ServerInfoStruct As SERVER_INFO_100
-        Dim ServerGroupStruct As NETRESOURCE
-        Dim strServerGroupStruct As String
         Dim I As Integer
-        Dim lElementNum As Long
-        Dim lMemoryIncrement As Long
-        Dim strControl As String
-        Dim aryName() As Object
-        Dim jCount As Integer = 0
-        Dim lThisServerLen As Long
-        Dim lThisStringLen As Long
-        Dim lLastServerLen As Long
         Dim lPrefLen As Long = -1 'MAX_PREFERRED_LENGTH: the API allocates room for every entry
-        Dim lindent As Long
-        Dim lFirstEnt As Long
-        Dim lServerEnum As Long
-        Dim lNumServers As Long
-        Dim lServerString As Long
-        Dim lTotalEnt As Long
-        Dim strDummyString As String = Space(255)
-        Dim flags As Integer
-        Dim iOption As Integer
         Dim EntriesRetreived As Long
         Dim aryAllServers() As Object
 
@@ -147,7 +122,6 @@ Public Class frmNetServerEnum
             ' Marshal.SizeOf(ServerInfoStruct).
             For I = 0 To EntriesRetreived - 1
                 ReDim Preserve aryAllServers(I)
-                strControl = vbNullString
                 RtlMoveMemory(ServerInfoStruct, ppBuff, Marshal.SizeOf(ServerInfoStruct))
                 'Retrieve the SQL Server's name from the namespace.
                 aryAllServers(I) = PointerToString(ServerInfoStruct.sv100_name)

@@ -150,7 +150,6 @@ Public Class frmWNetEnumResource
         Dim pBuf As Integer
         Dim pTmp As Integer
         Dim nrArray() As NETRESOURCE
-        Dim fReturn As Boolean
         Dim hLevel As Integer = lngEnumHandle
 
         'Get some resources here (networks, domains, machines, or shares)
@@ -205,11 +204,9 @@ Public Class frmWNetEnumResource
 
             Next
         Else
-            Dim lngLastError As Integer
             Dim lngLenError As Integer
 
             Dim strError As String
-            Dim strName As String
             strError = Space(255)
             ' The message is written into a 255-space buffer and then trimmed, with "AA: " marking
             ' a failure of the enumeration call itself.
@@ -286,7 +283,6 @@ Public Class frmWNetEnumResource
     ''' </summary>
     Private Function PointerToString(ByRef p As Integer) As String
 
-        Dim lngCount As Integer
         Dim strBuf As String
 
         strBuf = New String(ChrW(0), 255)
@@ -335,9 +331,7 @@ Public Class frmWNetEnumResource
         Dim lngResult As Integer
         Dim strLastErr As New String(Chr(32), 255)
         Dim strLastErr2 As New String(Chr(32), 255)
-        Dim strLastErr3 As New String(Chr(32), 255)
         Dim strErrRep As String
-        Dim lngLastErr As New Integer
         Dim lngMyHandle As Integer
         Dim lngLenError As Integer
         'can be fInit or not.
@@ -362,7 +356,6 @@ Public Class frmWNetEnumResource
                 Case 1208
                     strLastErr = New String(Chr(32), 255)
                     strLastErr2 = New String(Chr(32), 255)
-                    strLastErr3 = New String(Chr(32), 255)
 
                     'Extended error handling is required. Call WNetGetLastError to get the error code and extended error message.
                     ListBox_SQLservers.Items.Add("DD: An extended error has occurred.  ERROR_EXTENDED_ERROR")
