@@ -34,8 +34,8 @@ Public Class frmChild
             ' An empty RequiredDatabase keeps the connection's default database.
             If RequiredDatabase <> "" Then Me.Database = RequiredDatabase
         Catch e As System.Exception
-            Dim ErrorMsg As String = "Error:" & e.Message.ToString & vbNewLine & vbNewLine & "Source:" & e.Source.ToString
-            MsgBox(ErrorMsg.ToString, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error Connectiong to SQL Server")
+            Dim ErrorMsg As String = "Error:" & e.Message & vbNewLine & vbNewLine & "Source:" & e.Source.ToString
+            MsgBox(ErrorMsg, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error Connectiong to SQL Server")
             Dim Help As New frmHelpUnableToConnect
             Help.ShowDialog(Me)
             Throw e
@@ -57,9 +57,6 @@ Public Class frmChild
             Me.SqlConnection.Close()
             Throw
         End Try
-
-        For Each line As String In Me.richtextbox_SQLquery.Lines
-        Next
 
         ' The dialog's FileName is the window's file name. Save writes to it without asking, and
         ' the caption shows it.
@@ -107,7 +104,7 @@ Public Class frmChild
 
     Public Property Database() As String
         Get
-            Return Me.SqlConnection.Database.ToString
+            Return Me.SqlConnection.Database
         End Get
         Set(ByVal Value As String)
             ' ChangeDatabase throws on an unknown or inaccessible name, leaving the status bar and
@@ -963,7 +960,7 @@ Public Class frmChild
             Me.TextQueryResultsCacheFlush()
             Dim SqlExErrObj As System.Data.SqlClient.SqlError
             Dim Error_ As String
-            For Each SqlExErrObj In CType(e, SqlException).Errors
+            For Each SqlExErrObj In e.Errors
                 With SqlExErrObj
                     Error_ &= vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
                         "Class:" & .Class.ToString & ", Msg " & .Number.ToString & ", State " & .State.ToString & ", Line " & .LineNumber.ToString & vbNewLine & _
@@ -976,7 +973,7 @@ Public Class frmChild
         Catch Exception As System.Exception
             Me.TextQueryResultsCacheFlush()
             Dim Error_ As String
-            Error_ = vbNewLine & "Error:" & Exception.Message.ToString
+            Error_ = vbNewLine & "Error:" & Exception.Message
             'Display Errors in the RichTextBox
             Dim del As New Delegate_RichTextBox_AppendText_Exception(AddressOf RichTextBox_AppendText_Exception)
             Me.RichTextBox_SQLresults.Invoke(del, Me.RichTextBox_SQLresults, Error_)
@@ -1274,7 +1271,7 @@ Public Class frmChild
         Catch e As SqlException
             Dim Errobj As System.Data.SqlClient.SqlError
             Dim Error_ As String
-            For Each Errobj In CType(e, SqlException).Errors
+            For Each Errobj In e.Errors
                 With Errobj
                     Error_ &= vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
                         "Class:" & .Class.ToString & ", Msg " & .Number.ToString & ", State " & .State.ToString & ", Line " & .LineNumber.ToString & vbNewLine & _
@@ -1287,7 +1284,7 @@ Public Class frmChild
 
         Catch Exception As System.Exception
             Dim Error_ As String
-            Error_ = vbNewLine & "Error:" & Exception.Message.ToString
+            Error_ = vbNewLine & "Error:" & Exception.Message
 
             'Display Error Message to RichTextBox Messages
             Dim del As New Delegate_RichTextBox_AppendText_Exception(AddressOf RichTextBox_AppendText_Exception)
@@ -1410,7 +1407,7 @@ Public Class frmChild
             Dim Error_ As String
             Dim Errobj As System.Data.SqlClient.SqlError = Nothing
             Error_ = "Error on Query: " & Query & vbNewLine
-            For Each Errobj In CType(e, SqlException).Errors
+            For Each Errobj In e.Errors
                 With Errobj
                     Error_ = vbNewLine & "Error on Server:" & .Server & ", Source:" & .Source & vbNewLine & _
                         "Class:" & .Class.ToString & ", Msg " & .Number.ToString & ", State " & .State.ToString & ", Line " & .LineNumber.ToString & vbNewLine & _
@@ -1420,8 +1417,8 @@ Public Class frmChild
             MsgBox(Errobj.ToString, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error on Getting SQL Server Name")
             Values.Add("Error")
         Catch Exception As System.Exception
-            Dim ErrorMsg As String = "Error:" & Exception.Message.ToString & vbNewLine & vbNewLine & "Source:" & Exception.Source.ToString
-            MsgBox(ErrorMsg.ToString, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error on Query: " & Query)
+            Dim ErrorMsg As String = "Error:" & Exception.Message & vbNewLine & vbNewLine & "Source:" & Exception.Source.ToString
+            MsgBox(ErrorMsg, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error on Query: " & Query)
             Values.Add("Error")
         End Try
 
@@ -1463,12 +1460,8 @@ Public Class frmChild
 #Region " Function Get_Databases "
 
     Public Function Get_Databases() As ArrayList
-
-        Dim Results As ArrayList
         ' AllRows = True collects column 0 of every row, the database names.
-        Results = ExecuteQueryGetResult("sp_databases", 0, 0, True, 0)
-
-        Return Results
+        Return ExecuteQueryGetResult("sp_databases", 0, 0, True, 0)
     End Function
 
 #End Region
@@ -1484,9 +1477,9 @@ Public Class frmChild
         Else
             ' A "]" in the name is doubled so the bracketed name stays one identifier: "a]b"
             ' becomes [a]]b]. Column index 6 of the first result set is read as the level.
-            CompatibilityLevel = ExecuteQueryGetResult("EXEC sp_helpdb [" & Me.SqlConnection.Database.ToString.Replace("]", "]]") & "]", 0, 0, False, 6).Item(0)
+            CompatibilityLevel = ExecuteQueryGetResult("EXEC sp_helpdb [" & Me.SqlConnection.Database.Replace("]", "]]") & "]", 0, 0, False, 6).Item(0)
         End If
-        Me.StatusBarPanel_Database.Text = Me.SqlConnection.Database.ToString
+        Me.StatusBarPanel_Database.Text = Me.SqlConnection.Database
         If CompatibilityLevel.Length > 0 Then Me.StatusBarPanel_Database.Text = Me.StatusBarPanel_Database.Text & " (" & CompatibilityLevel & ")"
     End Sub
 
